@@ -303,6 +303,7 @@ Partial Public Class Dedupe
     Private iOutExists As Integer = 0
     Private RootDir As String = ""
     Private lSize As Long = 0
+    Private dtStart As Date
     Private DebugOn As Boolean = False
 
     Public Shared ReadOnly Property GetInstance() As Dedupe
@@ -390,6 +391,7 @@ Partial Public Class Dedupe
             Init()
 
             bRunning = True
+            dtStart = Date.Now
 
             Dim i As Integer = 0
             Dim sTmpFolder As String = ""
@@ -1294,9 +1296,13 @@ Partial Public Class Dedupe
     Public Function CreateDestinationFolder(ByVal pFolderPath As String) As Boolean
         Dim bRet As Boolean = False
 
+        ' A folder that cannot be created leaves bRet False; DupeHandling then reports it.
         If Directory.Exists(pFolderPath) = False Then
-            Directory.CreateDirectory(pFolderPath)
-            bRet = True
+            Try
+                Directory.CreateDirectory(pFolderPath)
+                bRet = True
+            Catch ex As Exception
+            End Try
         End If
 
         Return bRet
@@ -1352,6 +1358,71 @@ Partial Public Class Dedupe
         If currSearch IsNot Nothing Then currSearch.CancelAndWait()
     End Sub
 
+    ''' <summary>
+    ''' The run's second phase, once the file list is complete. A file whose size no other file
+    ''' shares is not hashed. The rest are hashed by up to MaxThreads HashWorker threads, each over
+    ''' its own FromID..ToID range of ProcessList, and this waits until all are Finished. Sorted by
+    ''' hash, the list then goes to FindDuplicates, unless the run was cancelled meanwhile.
+    ''' </summary>
+    Private Sub ContinueProcessing()
+        Dim i As Integer
+        Dim iPerThread As Integer = 0
+
+        ProcessList.Sort(New FileItemKeySorter)
+
+        For i = 0 To ProcessList.Count - 1
+            ProcessList(i).UpdateCalcMD5((i > 0 AndAlso ProcessList(i - 1).Key = ProcessList(i).Key) OrElse (i < ProcessList.Count - 1 AndAlso ProcessList(i + 1).Key = ProcessList(i).Key))
+            If Not ProcessList(i).CalcMD5 Then m_FileCountUniqueSize += 1
+        Next
+
+        Call EventHandlers.CountUpdatesEvent(GetStatus)
+        Application.DoEvents()
+
+        NumThreads = 0
+        If ProcessList.Count > 0 Then
+            iPerThread = CInt(Math.Ceiling(ProcessList.Count / MaxThreads))
+            NumThreads = CInt(Math.Ceiling(ProcessList.Count / iPerThread))
+        End If
+
+        For i = 0 To NumThreads - 1
+            Threads(i).FromID = i * iPerThread
+            Threads(i).ToID = Math.Min(Threads(i).FromID + iPerThread, ProcessList.Count) - 1
+            Threads(i).CurrID = Threads(i).FromID
+            Threads(i).Finished = False
+            Threads(i).WorkClass = New HashWorker
+            With Threads(i).WorkClass
+                .ThreadID = i
+                .FromID = Threads(i).FromID
+                .ToID = Threads(i).ToID
+                .CurrID = Threads(i).FromID
+                .UseAlgo = HashAlgorythm
+                AddHandler .ItemComplete, AddressOf ThreadItemCompleteEventHandler
+                AddHandler .IncrHashCounter, AddressOf ThreadIncrementEventHandler
+                AddHandler .IncrSkipCounter, AddressOf ThreadIncrementSkipEventHandler
+                AddHandler .ThreadComplete, AddressOf ThreadCompleteEventHandler
+            End With
+            Threads(i).Thread = New Thread(AddressOf Threads(i).WorkClass.StartProc)
+            Threads(i).Thread.IsBackground = True
+            Threads(i).Thread.Start()
+        Next
+
+        Do Until bAllFinished
+            bAllFinished = True
+            For i = 0 To NumThreads - 1
+                If Not Threads(i).Finished Then bAllFinished = False
+            Next
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+
+        ProcessList.Sort(New FileItemMD5Sorter)
+        If Not bCancel Then Call FindDuplicates()
+
+        slSize = (Date.Now - dtStart).ToString
+        Call EventHandlers.CountUpdatesEvent(GetStatus)
+        bRunning = False
+    End Sub
+
 #End Region
 
 #Region "Events"
@@ -1366,12 +1437,19 @@ Partial Public Class Dedupe
         Call ContinueProcessing()
     End Sub
 
+    ''' <summary>
+    ''' A cancelled search ends the run: nothing is hashed, moved or written.
+    ''' </summary>
     Private Sub Search_Cancelled(ByVal sender As Object, ByVal e As EventArgs)
-
+        Call EventHandlers.CountUpdatesEvent(GetStatus)
+        bRunning = False
     End Sub
 
     Private Sub Search_Failed(ByVal sender As Object, ByVal e As ThreadExceptionEventArgs)
-
+        ErrNum = -6
+        ErrText = "Searching the Folder Failed: " & e.Exception.Message
+        Call EventHandlers.CountUpdatesEvent(GetStatus)
+        bRunning = False
     End Sub
 
     Private Sub ResetCtls()

@@ -101,7 +101,7 @@ Partial Public Class DeDupe3Interface
                 Loop
                 FileCountCheckedForDupes.Text = oDeduper.FileCountFileListAdded
                 FileCountDuplicates.Text = oDeduper.FileCountDuplicates
-                Dim DeDupeList As DeDuper.DedupeItem() = oDeduper.DedupeLog
+                Dim DeDupeList As DeDuper.DedupeItem() = oDeduper.DedupeFilesList
                 sSkipList = oDeduper.SkippedFiles
                 If oDeduper.FileCountDupeFinalizeError > 0 Then
                     ' Replace(Space(30), " ", "-") builds a 30-dash separator line.

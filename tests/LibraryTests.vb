@@ -1,0 +1,60 @@
+Imports DeDuper
+
+''' <summary>
+''' The library's run pipeline, driven on the UI thread as both programs drive it.
+''' </summary>
+Public Class LibraryTests
+
+    <Fact>
+    Public Sub FilesOfAUniqueSizeAreNotHashed()
+        Dim sRoot As String = MakeTree()
+        OnUiThread(Sub()
+                       Dim d As Dedupe = Dedupe.GetInstance
+                       d.DeDupingAction = 6
+                       RunDedupe(d, sRoot)
+                       Assert.Equal(1, d.FileCountUniqueSize)
+                       Assert.Equal(11, d.FileCountHashCalced)
+                       Assert.Equal(6, d.FileCountDuplicates)
+                       Dim oUnique As FileItem = d.ProcessingList.Single(Function(f) f.Name = "u.txt")
+                       Assert.False(oUnique.CalcMD5)
+                       Assert.True(String.IsNullOrEmpty(oUnique.MD5))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyFolderIsANormalRunWithNothingFound()
+        Dim sRoot As String = Path.Combine(Path.GetTempPath(), "dedupe-empty-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sRoot)
+        OnUiThread(Sub()
+                       Dim d As Dedupe = Dedupe.GetInstance
+                       RunDedupe(d, sRoot)
+                       Assert.Equal(0, d.ErrorNumber)
+                       Assert.Equal(0, d.FileCountDuplicates)
+                       Assert.NotEqual("", d.strLSize)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelledRunEndsWithNothingMovedAndNoResultFile()
+        Dim sRoot As String = MakeTree()
+        For i As Integer = 1 To 2000
+            File.WriteAllText(Path.Combine(sRoot, "sub", "f" & i & ".txt"), "hello" & vbLf)
+        Next
+        Dim before As String() = FilesIn(sRoot)
+        OnUiThread(Sub()
+                       Dim d As Dedupe = Dedupe.GetInstance
+                       d.DeDupingAction = 3
+                       d.ResultTextFileOutputPath = Path.Combine(sRoot, "!dedupelog.txt")
+                       d.DedupeFilesInFolder(sRoot, True)
+                       d.CancelProcessing()
+                       Dim tEnd As Date = Date.Now.AddSeconds(60)
+                       Do While d.isRunning And Date.Now < tEnd
+                           Application.DoEvents()
+                       Loop
+                       Assert.False(d.isRunning)
+                   End Sub)
+        Assert.Equal(before, FilesIn(sRoot))
+        Assert.False(File.Exists(Path.Combine(sRoot, "!dedupelog.txt")))
+    End Sub
+
+End Class

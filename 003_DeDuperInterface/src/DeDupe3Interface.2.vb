@@ -6,7 +6,7 @@ Partial Public Class DeDupe3Interface
     Public Shared sVersion = "4.1.0.0"
     Public Shared sYear = "2011/12"
 
-    Private Sub DeDupe3Interface_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub DeDupe3Interface_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         AddHandler btnQuit.Click, AddressOf btnQuit_Click
         AddHandler btnCancel.Click, AddressOf btnStartDedupe_Click
@@ -41,6 +41,7 @@ Partial Public Class DeDupe3Interface
         btnSettings.Tag = pSettings
         btnResults.Tag = pResults
         btnLog.Tag = pLog
+        lstNavPanels = New List(Of Button)
         lstNavPanels.Add(btnMain)
         lstNavPanels.Add(btnSettings)
         lstNavPanels.Add(btnResults)
@@ -85,6 +86,7 @@ Partial Public Class DeDupe3Interface
         DInclExcl.Add(InclExt)
         DInclExcl.Add(ExclExt)
 
+        ButtonList = New List(Of Button)
         ButtonList.Add(btnPopSub)
         ButtonList.Add(btnReportOut)
         ButtonList.Add(btnCentralDup)
@@ -214,7 +216,7 @@ Partial Public Class DeDupe3Interface
                     sValue = String.Copy(sTip)
                     ' PathEllipsis shortens the middle of the path so the file name at the end
                     ' stays visible within the column width and row height.
-                    TextRenderer.MeasureText(sValue, .Cells(e.Column.Index).Style.Font, New Size(CType(sender, DataGridView).Columns(e.Column.Index).Width, oRow.Height), TextFormatFlags.ModifyString Or TextFormatFlags.PathEllipsis)
+                    TextRenderer.MeasureText(sValue, If(.Cells(e.Column.Index).Style.Font, CType(sender, DataGridView).Font), New Size(CType(sender, DataGridView).Columns(e.Column.Index).Width, oRow.Height), TextFormatFlags.ModifyString Or TextFormatFlags.PathEllipsis)
                     .Cells(e.Column.Index).Value = sValue
                     If sValue.IndexOf("\0") >= 0 Then
                         sTip = sValue.Substring(0, sValue.IndexOf("\0"))

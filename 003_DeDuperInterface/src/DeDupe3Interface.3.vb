@@ -58,6 +58,7 @@ Partial Public Class DeDupe3Interface
                     ' "jpg", "png" and "", with UBound 2, so the loop covers indexes 0 to 1. Blank
                     ' lines are dropped by the Trim test.
                     Dim sExt As String() = Split(Extensions.Text & vbCrLf, vbCrLf)
+                    ExtList = New ArrayList
                     For iItmCount = 0 To UBound(sExt) - 1
                         If Trim(sExt(iItmCount)) <> "" Then ExtList.Add(Trim(sExt(iItmCount)))
                     Next
@@ -193,15 +194,18 @@ Partial Public Class DeDupe3Interface
                 tDedupeItem = DedupeFilesList(iCount)
                 Dim UserRow As New DataGridViewRow()
                 UserRow.CreateCells(DataGridView2)
+                ' Mono draws no text in a row too low for its whole line, so rows get the font's room.
+                UserRow.Height = DataGridView2.RowsDefaultCellStyle.Font.Height + 8
                 If tDedupeItem.Hash Is Nothing Then
                     Exit For
                 End If
-                ' Column sizes are set once, from the first item. Every hash is assumed to be as
-                ' long as the first one; a 64-character hash gives 64*8+16 = 528 px.
+                ' Column sizes are set once, from the first item, each at least its MinimumWidth.
+                ' Every hash is assumed to be as long as the first one; a 64-character hash gives
+                ' 64*8+16 = 528 px.
                 If iCount = 0 Then
-                    DataGridView2.Columns(0).Width = (8 * iTempVal) + 16
+                    DataGridView2.Columns(0).Width = Math.Max((8 * iTempVal) + 16, DataGridView2.Columns(0).MinimumWidth)
                     DataGridView2.Columns(3).Width = 65
-                    DataGridView2.Columns(5).Width = (tDedupeItem.Hash.Length * 8) + 16
+                    DataGridView2.Columns(5).Width = Math.Max((tDedupeItem.Hash.Length * 8) + 16, DataGridView2.Columns(5).MinimumWidth)
                     ' The space left after the number and action columns and a 50 px margin is
                     ' split evenly across the three path columns.
                     Dim tColWidth As Integer = DataGridView2.Width - DataGridView2.Columns(0).Width - DataGridView2.Columns(3).Width - 50
@@ -222,17 +226,18 @@ Partial Public Class DeDupe3Interface
                     .Cells(0).Style.BackColor = Drawing.Color.FromArgb(255, 0, 0, 255)
                     .Cells(0).Style.ForeColor = Drawing.Color.White()
                     .Cells(0).Style.Font = New Font(DataGridView2.DefaultCellStyle.Font.FontFamily, DataGridView2.DefaultCellStyle.Font.Size - 3, FontStyle.Bold)
-                    ' This matches absolute paths, either a \\server\share UNC root or a drive
-                    ' letter. A path that does not match is treated as relative, and the tooltip
-                    ' gets the work or dupe root prefixed.
-                    Dim r As New Regex("^((\\\\[a-zA-Z0-9-]+\\[a-zA-Z0-9`~!@#$%^&(){}'._-]+([ ]+[a-zA-Z0-9`~!@#$%^&(){}'._-]+)*)|([a-zA-Z]:))(\\[^ \\/:*?""<>|]+([ ]+[^ \\/:*?""<>|]+)*)*\\?$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
+                    ' This matches absolute paths: a \\server\share UNC root, a drive letter, or on
+                    ' Unix a leading "/", with "\" or "/" between the parts. A path that does not
+                    ' match is treated as relative, and the tooltip gets the work or dupe root
+                    ' prefixed.
+                    Dim r As New Regex("^((\\\\[a-zA-Z0-9-]+\\[a-zA-Z0-9`~!@#$%^&(){}'._-]+([ ]+[a-zA-Z0-9`~!@#$%^&(){}'._-]+)*)|([a-zA-Z]:)|(?=/))([\\/][^ \\/:*?""<>|]+([ ]+[^ \\/:*?""<>|]+)*)*[\\/]?$", RegexOptions.IgnoreCase Or RegexOptions.Singleline)
                     .Cells(1).ToolTipText = String.Copy(tDedupeItem.Original)
                     If r.IsMatch(tDedupeItem.Original) = False And workroot <> "" Then .Cells(1).ToolTipText = workroot & .Cells(1).ToolTipText
                     ' MeasureText with ModifyString rewrites the string it is given into its
                     ' ellipsised form. A fresh copy is measured, so the item's own string is not
                     ' changed in place.
                     tstr = String.Copy(tDedupeItem.Original)
-                    TextRenderer.MeasureText(tstr, UserRow.Cells(1).Style.Font, New Size(DataGridView2.Columns(1).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
+                    TextRenderer.MeasureText(tstr, If(UserRow.Cells(1).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(1).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
                     .Cells(1).Value = tstr
                     If tstr.IndexOf("\0") >= 0 Then
                         tDedupeItem.Original = tstr.Substring(0, tstr.IndexOf("\0"))
@@ -243,7 +248,7 @@ Partial Public Class DeDupe3Interface
                     .Cells(2).ToolTipText = String.Copy(tDedupeItem.Duplicate)
                     If r.IsMatch(tDedupeItem.Duplicate) = False And workroot <> "" Then .Cells(2).ToolTipText = workroot & .Cells(2).ToolTipText
                     tstr = String.Copy(tDedupeItem.Duplicate)
-                    TextRenderer.MeasureText(tstr, UserRow.Cells(2).Style.Font, New Size(DataGridView2.Columns(2).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
+                    TextRenderer.MeasureText(tstr, If(UserRow.Cells(2).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(2).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
                     .Cells(2).Value = tstr
                     If tstr.IndexOf("\0") >= 0 Then
                         tDedupeItem.Duplicate = tstr.Substring(0, tstr.IndexOf("\0"))
@@ -256,9 +261,12 @@ Partial Public Class DeDupe3Interface
                     .Cells(3).Style.BackColor = Drawing.Color.FromArgb(255, 220, 220, 220)
                     .Cells(3).Style.Font = New Font(DataGridView2.DefaultCellStyle.Font.FontFamily, DataGridView2.DefaultCellStyle.Font.Size - 3, DataGridView2.DefaultCellStyle.Font.Style)
                     .Cells(4).ToolTipText = String.Copy(tDedupeItem.MovedTo)
-                    If r.IsMatch(tDedupeItem.MovedTo) = False And duperoot <> "" Then .Cells(4).ToolTipText = duperoot & .Cells(4).ToolTipText
+                    ' A log cuts the central folder, which has no closing separator, from MovedTo, so
+                    ' on Unix its relative "/name" looks absolute: it gets the dupe root too when
+                    ' that names a file.
+                    If (r.IsMatch(tDedupeItem.MovedTo) = False Or System.IO.File.Exists(duperoot & tDedupeItem.MovedTo)) And duperoot <> "" Then .Cells(4).ToolTipText = duperoot & .Cells(4).ToolTipText
                     tstr = String.Copy(tDedupeItem.MovedTo)
-                    TextRenderer.MeasureText(tstr, UserRow.Cells(4).Style.Font, New Size(DataGridView2.Columns(4).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
+                    TextRenderer.MeasureText(tstr, If(UserRow.Cells(4).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(4).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
                     .Cells(4).Value = tstr
                     If tstr.IndexOf("\0") >= 0 Then
                         tDedupeItem.MovedTo = tstr.Substring(0, tstr.IndexOf("\0"))
@@ -409,13 +417,13 @@ Partial Public Class DeDupe3Interface
                     With UserRow
                         tstr = String.Intern(sFolders(iCount))
                         ' No ModifyString flag here, so tstr is not rewritten.
-                        TextRenderer.MeasureText(tstr, UserRow.Cells(2).Style.Font, New Size(DataGridView1.Columns(2).Width, UserRow.Height), TextFormatFlags.NoClipping)
+                        TextRenderer.MeasureText(tstr, If(UserRow.Cells(2).Style.Font, DataGridView1.Font), New Size(DataGridView1.Columns(2).Width, UserRow.Height), TextFormatFlags.NoClipping)
                         .Cells(2).Value = tstr
                         .Cells(0).ToolTipText = tstr
                         ' A separate copy is ellipsised, because ModifyString writes into the
                         ' string and would otherwise alter the interned path stored in column 2.
                         tempstr = String.Copy(sFolders(iCount))
-                        TextRenderer.MeasureText(tempstr, UserRow.Cells(0).Style.Font, New Size(DataGridView1.Columns(0).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
+                        TextRenderer.MeasureText(tempstr, If(UserRow.Cells(0).Style.Font, DataGridView1.Font), New Size(DataGridView1.Columns(0).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
                         .Cells(0).Value = tempstr
                         If tempstr.IndexOf("\0") >= 0 Then
                             sFolders(iCount) = tempstr.Substring(0, tempstr.IndexOf("\0"))

@@ -423,8 +423,9 @@ Partial Public Class DeDupe3Interface
                 Dim oStartInfo As New System.Diagnostics.ProcessStartInfo
                 oStartInfo.FileName = "explorer.exe"
                 ' "/select" opens the parent window with the folder highlighted. The path is
-                ' quoted so spaces survive.
-                oStartInfo.Arguments = "/n: /select,""" & oSender.Text & """"
+                ' quoted so spaces survive, without the root's closing "\", which would escape
+                ' the closing quote where the arguments are split by the runtime.
+                oStartInfo.Arguments = "/n: /select,""" & oSender.Text.TrimEnd("\"c) & """"
                 oStartInfo.UseShellExecute = False
                 oProcessStart.StartInfo = oStartInfo
                 oProcessStart.Start()

@@ -82,12 +82,10 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
-    Public Sub IncludedExtensionsAloneAreProcessed()
+    Public Sub IncludedExtensionsAloneAreProcessedAndASingleDupeIsListed()
         Dim sRoot As String = MakeTree(), sOut As String = ""
-        RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/inclext:DOC")
-        Dim sLog As String = File.ReadAllText(Path.Combine(sRoot, "!dedupelog.txt"))
-        Assert.Contains("b - Copy.doc", sLog)
-        Assert.Equal(1, sLog.Split({vbTab & "Reported"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(1, RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/inclext:DOC", "/returnresults:yes"))
+        Assert.Contains(Path.Combine(sRoot, "b - Copy.doc") & vbTab & Path.Combine(sRoot, "b.doc") & vbTab & "Reported" & vbTab, sOut)
     End Sub
 
     <Fact>

@@ -306,7 +306,7 @@ Module DedupeCmd
                     ' tab-separated lines only: duplicate, original, action, moved-to.
                     Console.Clear()
                     dp = .DedupeFilesList
-                    If UBound(dp) > 0 Then
+                    If .FileCountDuplicates > 0 Then
                         For ma = 0 To UBound(dp)
 
                             Console.WriteLine(dp(ma).Duplicate & vbTab & dp(ma).Original & vbTab & dp(ma).Action & vbTab & dp(ma).MovedTo)

@@ -105,4 +105,32 @@ Public Class CommandLineTests
         Assert.False(File.Exists(Path.Combine(sRoot, "!dedupelog.txt")))
     End Sub
 
+    <Fact>
+    Public Sub ChosenAlgorithmHashesAndNamesTheResultColumn()
+        Dim sRoot As String = MakeTree(), sOut As String = ""
+        RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/algo:MD5")
+        Dim sLog As String = File.ReadAllText(Path.Combine(sRoot, "!dedupelog.txt"))
+        Assert.Contains(vbTab & "MD5 ", sLog)
+        Assert.Contains(vbTab & "B1946AC92492D2347C6235B4D2611184", sLog)
+    End Sub
+
+    <Fact>
+    Public Sub FolderPriorityListKeepsTheCopyInTheHigherFolder()
+        Dim sRoot As String = MakeTree(), sOut As String = ""
+        Dim sList As String = sRoot & "-prio.txt"
+        File.WriteAllText(sList, "5|" & sRoot & vbCrLf & "1|" & Path.Combine(sRoot, "other") & vbCrLf)
+        RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/returnresults:yes", "/folderpriolist:" & sList)
+        ' The name and subfolder rules alone keep other/c.txt over c.bak.
+        Assert.Contains(Path.Combine(sRoot, "other", "c.txt") & vbTab & Path.Combine(sRoot, "c.bak") & vbTab, sOut)
+    End Sub
+
+    <Fact>
+    Public Sub ExcludedExtensionsAreSkippedInAnyCase()
+        Dim sRoot As String = MakeTree(), sOut As String = ""
+        File.WriteAllText(Path.Combine(sRoot, "e.TXT"), "eee" & vbLf)
+        File.WriteAllText(Path.Combine(sRoot, "e - Copy.TXT"), "eee" & vbLf)
+        Assert.Equal(1, RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/returnresults:yes", "/exclext:txt"))
+        Assert.Contains(Path.Combine(sRoot, "b - Copy.doc") & vbTab, sOut)
+    End Sub
+
 End Class

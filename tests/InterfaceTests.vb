@@ -58,7 +58,9 @@ Public Class InterfaceTests
                        f.chkShowHash.Checked = Not f.chkShowHash.Checked
                        Assert.Equal(f.chkShowHash.Checked, f.DataGridView2.Columns(5).Visible)
                    End Sub)
-        Assert.Equal(Sorted(Kept, InDeduped(Dupes)), FilesIn(sRoot))
+        ' The priority grid lists each subfolder at -1, below the unlisted top folder's 0.
+        Dim moved As String() = {"Copy of a.txt", "sub/a.txt", "b - Copy.doc", "other/c.txt", "other/d - Copy.txt", "x[2].txt"}
+        Assert.Equal(Sorted({"a.txt", "b.doc", "c.bak", "other/d.txt", "u.txt", "x.txt"}, InDeduped(moved)), FilesIn(sRoot))
     End Sub
 
     <Fact>

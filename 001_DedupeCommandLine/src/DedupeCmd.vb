@@ -263,7 +263,7 @@ Module DedupeCmd
 
                 ' continue
                 AddHandler EventHandlers.CountUpdates, AddressOf UpdateCounters
-                .DedupeFilesInFolder(ss, bIncludeSubs, "")
+                .DedupeFilesInFolder(ss, bIncludeSubs, sAlgo)
 
                 ' The run keeps going after DedupeFilesInFolder returns, so Main polls isRunning
                 ' once a second until it finishes.

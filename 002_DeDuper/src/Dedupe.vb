@@ -352,9 +352,8 @@ Partial Public Class Dedupe
 
         ProcessList.Clear()
         ProcessList = New List(Of FileItem)
-        FolderPrioritiesArr = Nothing
-
-        ReDim FolderPrioritiesArr(0)
+        ' The priority list is a setting like the others and survives Init once it exists.
+        If FolderPrioritiesArr Is Nothing Then ReDim FolderPrioritiesArr(0)
         DedupeListArr = Nothing
         ReDim DedupeListArr(0)
 
@@ -427,7 +426,7 @@ Partial Public Class Dedupe
             For i = 0 To UBound(FolderPrioritiesArr)
                 sTmpFolder = LCase(FolderPrioritiesArr(i).Folder)
                 If sTmpFolder <> "" And sTmpFolder Is Nothing = False Then
-                    If Not FolderIsOkay(sTmpFolder, False, True) Then
+                    If FolderIsOkay(sTmpFolder, False, True) Then
                         iTmpPrio = FolderPrioritiesArr(i).Priority
 
                         ' Relative priority folders are resolved against RootDir and lowercased,
@@ -547,12 +546,12 @@ Partial Public Class Dedupe
         ' inserted into the regex unescaped and without a leading dot, since the pattern already
         ' supplies "\.".
         Dim sPattern As String = ".*(?!\[deduped\])\..*$"
+        ' (?i) makes the extension match case-insensitive whatever case the list entries have.
         If InclExtensions.Count > 0 Then
-            ' (?i) makes the extension match case-insensitive whatever case the list entries have.
             sPattern = "([^\s]+(?!\[deduped\])(\.(?i)(" & Join(InclExtensions.ToArray, "|") & "))$)"
 
         ElseIf ExcludedExtensions.Count > 0 Then
-            sPattern = "^.*(?!\[deduped\])\.(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & ")"
+            sPattern = "^.*(?!\[deduped\])\.(?i)(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & ")"
 
         End If
 
@@ -846,11 +845,11 @@ Partial Public Class Dedupe
         iSwapTrigger = 0
         iSwapTriggerFalse = 0
 
-        ' Keys are lowercased full directories, and DirectoryFull ends in a backslash, so a key
-        ' matches only when it is written the same way. A directory without an entry gets priority
-        ' 0 from TryGetValue.
-        FolderPriorities.TryGetValue(LCase(oOrg.DirectoryFull), iOrgPrio)
-        FolderPriorities.TryGetValue(LCase(oDupe.DirectoryFull), iDupePrio)
+        ' Keys are lowercased full directories without a closing separator, so DirectoryFull is
+        ' looked up without its own. A directory without an entry gets priority 0 from
+        ' TryGetValue.
+        FolderPriorities.TryGetValue(LCase(oOrg.DirectoryFull).TrimEnd("\"c, "/"c), iOrgPrio)
+        FolderPriorities.TryGetValue(LCase(oDupe.DirectoryFull).TrimEnd("\"c, "/"c), iDupePrio)
 
         ' Any difference in folder priority decides on its own and skips every name rule. The
         ' higher number wins the original role: dupe folder 2 against org folder 1 returns True.

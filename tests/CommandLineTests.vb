@@ -28,6 +28,23 @@ Public Class CommandLineTests
         Assert.Contains("other/d - Copy.txt", sLog)
     End Sub
 
+    <Fact>
+    Public Sub EveryDupeIsFoundUnderALowOpenFileLimit()
+        Dim sRoot As String = Path.Combine(Path.GetTempPath(), "dedupe-many-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sRoot)
+        For i As Integer = 1 To 3000
+            File.WriteAllText(Path.Combine(sRoot, "f" & i & ".bin"), New String(Chr(48 + i Mod 7), 64))
+        Next
+        Dim sExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DedupeCommandLine.exe")
+        Dim psi As New ProcessStartInfo("sh", "-c 'ulimit -n 400; exec mono """ & sExe & """ """ & sRoot & """ /action:6 /pause:no'")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            Assert.Contains("Dupes Found & Dealt With: 2993", p.StandardOutput.ReadToEnd())
+        End Using
+    End Sub
+
     <Theory>
     <InlineData(1, "Moved")>
     <InlineData(2, "Moved")>

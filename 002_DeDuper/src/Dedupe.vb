@@ -1628,6 +1628,8 @@ Partial Public Class Dedupe
             Catch e As Exception
                 RaiseEvent IncrSkipCounter(ThreadID)
                 sRet = ""
+            Finally
+                If file IsNot Nothing Then file.Close()
             End Try
 
             Return sRet

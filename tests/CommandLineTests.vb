@@ -14,10 +14,12 @@ Public Class CommandLineTests
         Assert.Contains("/folderpriolist:", sOut)
     End Sub
 
-    <Fact>
-    Public Sub DefaultRunMovesDupesUnderDedupedWritesTheLogAndWaitsForEnter()
+    <Theory>
+    <InlineData("")>
+    <InlineData("/")>
+    Public Sub DefaultRunMovesDupesUnderDedupedWritesTheLogAndWaitsForEnter(ByVal sClosing As String)
         Dim sRoot As String = MakeTree(), sOut As String = ""
-        Assert.Equal(0, RunCli(sOut, vbLf, sRoot))
+        Assert.Equal(0, RunCli(sOut, vbLf, sRoot & sClosing))
         Assert.Equal(Sorted(Kept, Dupes.Select(Function(f) Path.Combine("[Deduped]", f)).ToArray()), FilesIn(sRoot))
         Assert.Contains("Files Processed: 12 in 00:", sOut)
         Assert.Contains("Dupes Found & Dealt With: 6", sOut)

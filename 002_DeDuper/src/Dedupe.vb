@@ -418,8 +418,10 @@ Partial Public Class Dedupe
             Else
                 RootDir = sFolder
             End If
-            ' RootDir always ends in a backslash. Relative paths are cut from full paths by its
-            ' length, and that length must include the separator.
+            ' RootDir always ends in a backslash, which takes the place of a closing separator of
+            ' this system. Relative paths are cut from full paths by its length, and that length
+            ' must include the separator.
+            If Strings.Right(RootDir, 1) = Path.DirectorySeparatorChar Then RootDir = Strings.Left(RootDir, RootDir.Length - 1)
             If Strings.Right(RootDir, 1) <> "\" Then RootDir = RootDir & "\"
 
 

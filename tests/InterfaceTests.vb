@@ -107,6 +107,18 @@ Public Class InterfaceTests
     End Sub
 
     <Fact>
+    Public Sub ShowHashTickedAtTheStartShowsTheHashColumn()
+        Dim sRoot As String = MakeTree(), sOut As String = ""
+        RunCli(sOut, "", sRoot, "/pause:no", "/action:6")
+        SaveSetting("DeDuper", "Interface", "ShowHash", "True")
+        WithWindow(Sub(f)
+                       Assert.True(f.chkShowHash.Checked)
+                       LoadLog(f, Path.Combine(sRoot, "!dedupelog.txt"))
+                       Assert.True(f.DataGridView2.Columns(5).Visible)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LogLinesWithTwoFourAndFiveFieldsAndTheHeaderLine()
         Dim sLog As String = Path.Combine(Path.GetTempPath(), "dedupe-log-" & Guid.NewGuid().ToString("N") & ".txt")
         File.WriteAllLines(sLog, {"#WORK ROOT#" & vbTab & "/w/", "#DUPE ROOT#" & vbTab & "/d", "Duplicate" & vbTab & "Original" & vbTab & "Action    " & vbTab & "Moved To" & vbTab & "SHA1",

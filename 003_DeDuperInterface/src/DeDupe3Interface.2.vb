@@ -122,6 +122,7 @@ Partial Public Class DeDupe3Interface
 
         EnableDebug.Checked = CBool(GetSetting("DeDuper", "Interface", "Debug", CStr(EnableDebug.Checked)))
         chkShowHash.Checked = CBool(GetSetting("DeDuper", "Interface", "ShowHash", CStr(chkShowHash.Checked)))
+        bShowHashColumn = chkShowHash.Checked
 
         ' A blank saved algorithm falls back to SHA1.
         If hashAlgo.Text = "" Then hashAlgo.Text = "SHA1"

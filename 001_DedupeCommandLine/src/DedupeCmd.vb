@@ -394,7 +394,6 @@ Module DedupeCmd
         Console.WriteLine("/pause: yes|no  - Pause after Results (Wait for Key Pressed)")
         Console.WriteLine("                  To prevent Command window from closing. (Default: yes)")
         Console.WriteLine("")
-        End
 
     End Sub
 

@@ -60,6 +60,9 @@ Public Class CommandLineTests
         Assert.Equal(0, RunCli(sOut, "", sRoot, "/pause:no", "/action:" & iAction))
         Assert.Equal(Sorted(Kept, expected(iAction - 1)), FilesIn(sRoot))
         Assert.Equal(6, File.ReadAllLines(Path.Combine(sRoot, "!dedupelog.txt")).Count(Function(l) l.Contains(vbTab & sLogAction.PadRight(10) & vbTab)))
+        ' A second run leaves the dupes already dealt with, renamed or in "[Deduped]", alone.
+        RunCli(sOut, "", sRoot, "/pause:no", "/action:" & iAction)
+        Assert.Equal(Sorted(Kept, expected(iAction - 1)), FilesIn(sRoot))
     End Sub
 
     <Fact>
@@ -89,6 +92,22 @@ Public Class CommandLineTests
         Assert.Contains("An Error Occurred. Error Number -6", sOut)
         Assert.True(Dupes.All(Function(f) File.Exists(Path.Combine(sRoot, f))))
         Assert.False(File.Exists(Path.Combine(sRoot, "!dedupelog.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub ASubfolderThatCannotBeReadIsPassedOver()
+        Dim sRoot As String = MakeTree()
+        Directory.CreateDirectory(Path.Combine(sRoot, "locked"))
+        Process.Start("chmod", "000 """ & Path.Combine(sRoot, "locked") & """").WaitForExit()
+        ' Root reads any folder, so the program runs as nobody, on a display of its own.
+        Dim sExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DedupeCommandLine.exe")
+        Dim psi As New ProcessStartInfo("setpriv", "--reuid=65534 --regid=65534 --clear-groups env HOME=/tmp xvfb-run -a mono """ & sExe & """ """ & sRoot & """ /pause:no /action:6 ""/result:" & sRoot & "-result.txt""")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            Assert.Contains("Dupes Found & Dealt With: 6", p.StandardOutput.ReadToEnd())
+        End Using
     End Sub
 
     <Fact>
@@ -148,6 +167,10 @@ Public Class CommandLineTests
         Dim sRoot As String = MakeTree(), sOut As String = ""
         File.WriteAllText(Path.Combine(sRoot, "e.TXT"), "eee" & vbLf)
         File.WriteAllText(Path.Combine(sRoot, "e - Copy.TXT"), "eee" & vbLf)
+        ' A dot in a folder name is not the extension's.
+        Directory.CreateDirectory(Path.Combine(sRoot, "v1.2"))
+        File.WriteAllText(Path.Combine(sRoot, "v1.2", "f.txt"), "fff" & vbLf)
+        File.WriteAllText(Path.Combine(sRoot, "v1.2", "g.txt"), "fff" & vbLf)
         Assert.Equal(1, RunCli(sOut, "", sRoot, "/pause:no", "/action:6", "/returnresults:yes", "/exclext:txt"))
         Assert.Contains(Path.Combine(sRoot, "b - Copy.doc") & vbTab, sOut)
     End Sub

@@ -35,6 +35,49 @@ Public Class LibraryTests
     End Sub
 
     <Fact>
+    Public Sub MissingFolderEndsTheCallAndTheNextRunStarts()
+        Dim sRoot As String = MakeTree()
+        OnUiThread(Sub()
+                       Dim d As Dedupe = Dedupe.GetInstance
+                       d.DedupeFilesInFolder(sRoot & "-missing")
+                       Assert.Equal(-2, d.ErrorNumber)
+                       Assert.False(d.isRunning)
+                       d.DeDupingAction = 6
+                       RunDedupe(d, sRoot)
+                       Assert.Equal(6, d.FileCountDuplicates)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MoveToCentralFolderWithoutOneUsesDedupedUnderTheRoot()
+        Dim sRoot As String = MakeTree()
+        OnUiThread(Sub()
+                       Dim d As Dedupe = Dedupe.GetInstance
+                       d.DeDupingAction = 5
+                       d.CentralDupeBackupFolder = ""
+                       RunDedupe(d, sRoot)
+                       Assert.Equal(0, d.ErrorNumber)
+                   End Sub)
+        Assert.Equal(Sorted(Kept, Dupes.Select(Function(f) Path.Combine("[Deduped]", f)).ToArray()), FilesIn(sRoot))
+    End Sub
+
+    <Fact>
+    Public Sub Crc32HashesPartOfABufferAndAFileAnotherReaderHasOpen()
+        Dim sFile As String = Path.GetTempFileName()
+        File.WriteAllText(sFile, "123456789")
+        Assert.Equal({&HCB, &HF4, &H39, &H26}, New Crc32().ComputeHash(Text.Encoding.ASCII.GetBytes("xx123456789yy"), 2, 9).Select(Function(b) CInt(b)))
+        Using oReader As New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal("cbf43926", New Crc32().CRC32File(sFile))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FileItemRowHasAFieldForEachHeaderName()
+        Dim oItem As New FileItem
+        Assert.Equal(oItem.Names.Split("|"c).Length, oItem.ToString.Split("|"c).Length)
+    End Sub
+
+    <Fact>
     Public Sub CancelledRunEndsWithNothingMovedAndNoResultFile()
         Dim sRoot As String = MakeTree()
         For i As Integer = 1 To 2000

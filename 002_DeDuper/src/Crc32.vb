@@ -39,7 +39,7 @@ Imports System.IO
         Public Function CRC32File(ByVal sFile As String) As String
             If File.Exists(sFile) Then
                 Dim s As String = String.Empty
-                Using fs As FileStream = File.Open(sFile, FileMode.Open)
+                Using fs As FileStream = File.Open(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
                     For Each b As Byte In MyClass.ComputeHash(fs)
                         s &= b.ToString("x2").ToLower
                     Next
@@ -157,7 +157,7 @@ Imports System.IO
             Dim i As Integer
             Dim crc As UInteger = seed
 
-            For i = start To size - 1
+            For i = start To start + size - 1
                 ' Each byte takes one lookup: the input byte XOR the low byte of crc picks the
                 ' entry, which is XORed into crc shifted right by 8.
                 crc = (crc >> 8) Xor table(CByte(buffer(i)) Xor (crc And &HFF))

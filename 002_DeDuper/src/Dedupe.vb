@@ -398,6 +398,7 @@ Partial Public Class Dedupe
             Dim sFolderKey As String = ""
 
             If Not FolderIsOkay(sFolder, True) Then
+                bRunning = False
                 Exit Sub
             End If
 
@@ -445,7 +446,7 @@ Partial Public Class Dedupe
 
 
             If ExclExtensions.Count > 0 Then
-                For i = 0 To ExclExtensions.Count - 1
+                For i = ExclExtensions.Count - 1 To 0 Step -1
                     sTmpFolder = ExclExtensions(i)
                     If UCase(sTmpFolder) <> sTmpFolder Then
                         ExclExtensions.Remove(sTmpFolder)
@@ -455,7 +456,7 @@ Partial Public Class Dedupe
             End If
 
             If InclExtensions.Count > 0 Then
-                For i = 0 To InclExtensions.Count - 1
+                For i = InclExtensions.Count - 1 To 0 Step -1
                     sTmpFolder = InclExtensions(i)
                     If UCase(sTmpFolder) <> sTmpFolder Then
                         InclExtensions.Remove(sTmpFolder)
@@ -465,9 +466,9 @@ Partial Public Class Dedupe
             End If
             IncludeSub = bInclSub
 
-            ' Action 5 without a central folder falls back to moving duplicates under the scanned
-            ' root.
-            If DeDupeAction = 5 AndAlso (CentralDupeBackFolder = "" Or CentralDupeBackFolder Is Nothing) Then CentralDupeBackFolder = RootDir
+            ' Action 5 without a central folder falls back to moving duplicates into a "[Deduped]"
+            ' folder under the scanned root, as both programs' defaults do.
+            If DeDupeAction = 5 AndAlso (CentralDupeBackFolder = "" Or CentralDupeBackFolder Is Nothing) Then CentralDupeBackFolder = RootDir & "[Deduped]"
 
             ProcessList = New List(Of FileItem)
             Call ProcessFolders(RootDir)
@@ -546,14 +547,17 @@ Partial Public Class Dedupe
     Private Sub ProcessFolders(ByVal sFolder As String)
         ' Only one filter applies: the include list wins over the exclude list. Entries are
         ' inserted into the regex unescaped and without a leading dot, since the pattern already
-        ' supplies "\.".
-        Dim sPattern As String = ".*(?!\[deduped\])\..*$"
+        ' supplies "\.". The lookahead at the start leaves out every path that holds "[deduped]"
+        ' in any case, so a "[Deduped]" folder or a renamed "[DEDUPED]" file is not dealt with again.
+        Dim sPattern As String = "^(?!.*(?i:\[deduped\])).*\..*$"
         ' (?i) makes the extension match case-insensitive whatever case the list entries have.
         If InclExtensions.Count > 0 Then
-            sPattern = "([^\s]+(?!\[deduped\])(\.(?i)(" & Join(InclExtensions.ToArray, "|") & "))$)"
+            sPattern = "^(?!.*(?i:\[deduped\])).*([^\s]+(\.(?i)(" & Join(InclExtensions.ToArray, "|") & "))$)"
 
         ElseIf ExcludedExtensions.Count > 0 Then
-            sPattern = "^.*(?!\[deduped\])\.(?i)(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & ")"
+            ' The dot is the last one of the path, so a dot in a folder or earlier in the name
+            ' does not stand in for it, and each entry is the whole extension.
+            sPattern = "^(?!.*(?i:\[deduped\])).*\.(?i)(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & "$)[^.\\/]*$"
 
         End If
 
@@ -1622,16 +1626,15 @@ Partial Public Class Dedupe
                     ' use it for real   
                     md5 = GetHashAlgotithm(HashAlgorithmName)
                 End If
-                RaiseEvent IncrHashCounter(ThreadID)
-
-
                 sRet = HashToString(md5.ComputeHash(file))
+                RaiseEvent IncrHashCounter(ThreadID)
 
             Catch e As Exception
                 RaiseEvent IncrSkipCounter(ThreadID)
                 sRet = ""
             Finally
                 If file IsNot Nothing Then file.Close()
+                If md5 IsNot Nothing Then md5.Dispose()
             End Try
 
             Return sRet

@@ -22,8 +22,8 @@ Public NotInheritable Class DirSearchWorker
     End Sub
 
     ''' <summary>
-    ''' DoSearch only stops early on cancel. The cancel is acknowledged here, once the recursion
-    ''' has fully unwound.
+    ''' DoSearch only stops early on cancel; a subfolder it may not read is passed over. The cancel
+    ''' is acknowledged here, once the recursion has fully unwound.
     ''' </summary>
     Protected Overrides Sub DoWork()
         Me.DoSearch(Me.searchDir)
@@ -48,7 +48,10 @@ Public NotInheritable Class DirSearchWorker
             ' depth-first with the parent first.
             If inclSub Then
                 For Each sdir As String In Directory.GetDirectories(folder)
-                    DoSearch(sdir)
+                    Try
+                        DoSearch(sdir)
+                    Catch ex As UnauthorizedAccessException
+                    End Try
                 Next
             End If
         End If

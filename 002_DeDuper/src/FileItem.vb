@@ -54,7 +54,8 @@ Public Class FileItem
   Public Overrides Function ToString() As String
     Dim Spacer As String = vbTab & "|" & vbTab
     ToString = Name & Spacer & _
-        BaseName & Extension & Spacer & _
+        BaseName & Spacer & _
+        Extension & Spacer & _
         Directory & Spacer & _
         DirectoryFull & Spacer & _
         FullPath & Spacer & _

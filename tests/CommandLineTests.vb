@@ -37,14 +37,7 @@ Public Class CommandLineTests
         For i As Integer = 1 To 3000
             File.WriteAllText(Path.Combine(sRoot, "f" & i & ".bin"), New String(Chr(48 + i Mod 7), 64))
         Next
-        Dim sExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DedupeCommandLine.exe")
-        Dim psi As New ProcessStartInfo("sh", "-c 'ulimit -n 400; exec mono """ & sExe & """ """ & sRoot & """ /action:6 /pause:no'")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using p As Process = Process.Start(psi)
-            Assert.Contains("Dupes Found & Dealt With: 2993", p.StandardOutput.ReadToEnd())
-        End Using
+        Assert.Contains("Dupes Found & Dealt With: 2993", RunCliUnder("ulimit -n 400; exec", """" & sRoot & """ /action:6 /pause:no"))
     End Sub
 
     <Theory>
@@ -98,16 +91,8 @@ Public Class CommandLineTests
     Public Sub ASubfolderThatCannotBeReadIsPassedOver()
         Dim sRoot As String = MakeTree()
         Directory.CreateDirectory(Path.Combine(sRoot, "locked"))
-        Process.Start("chmod", "000 """ & Path.Combine(sRoot, "locked") & """").WaitForExit()
         ' Root reads any folder, so the program runs as nobody, on a display of its own.
-        Dim sExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DedupeCommandLine.exe")
-        Dim psi As New ProcessStartInfo("setpriv", "--reuid=65534 --regid=65534 --clear-groups env HOME=/tmp xvfb-run -a mono """ & sExe & """ """ & sRoot & """ /pause:no /action:6 ""/result:" & sRoot & "-result.txt""")
-        psi.UseShellExecute = False
-        psi.RedirectStandardOutput = True
-        psi.EnvironmentVariables("MONO_IOMAP") = "all"
-        Using p As Process = Process.Start(psi)
-            Assert.Contains("Dupes Found & Dealt With: 6", p.StandardOutput.ReadToEnd())
-        End Using
+        Assert.Contains("Dupes Found & Dealt With: 6", RunCliUnder("chmod 000 """ & sRoot & "/locked"" && exec setpriv --reuid=65534 --regid=65534 --clear-groups env HOME=/tmp xvfb-run -a", """" & sRoot & """ /pause:no /action:6 ""/result:" & sRoot & "-result.txt"""))
     End Sub
 
     <Fact>

@@ -69,6 +69,21 @@ Friend Module Helpers
         End Using
     End Function
 
+    ''' <summary>
+    ''' Runs sh -c "sPrefix mono DedupeCommandLine.exe sArgs" with MONO_IOMAP=all, for a run under a
+    ''' limit or as another user. Returns its standard output.
+    ''' </summary>
+    Friend Function RunCliUnder(ByVal sPrefix As String, ByVal sArgs As String) As String
+        Dim sExe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DedupeCommandLine.exe")
+        Dim psi As New ProcessStartInfo("sh", "-c '" & sPrefix & " mono """ & sExe & """ " & sArgs & "'")
+        psi.UseShellExecute = False
+        psi.RedirectStandardOutput = True
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Using p As Process = Process.Start(psi)
+            Return p.StandardOutput.ReadToEnd()
+        End Using
+    End Function
+
     Private uiHost As Form
 
     ''' <summary>

@@ -64,6 +64,31 @@ Public Class InterfaceTests
     End Sub
 
     <Fact>
+    Public Sub StartRightAfterACancelWaitsForTheCancelledRun()
+        Dim sRoot As String = MakeTree()
+        WithWindow(Sub(f)
+                       f.txtProcessingFolder.Text = sRoot
+                       f.DupeAction6.Checked = True
+                       ' One timer answers Yes to the cancel question, the other clicks Cancel and
+                       ' then, on the Main tab, DeDupe again once the run is under way.
+                       Dim tAnswer As New Timer With {.Interval = 20}, tUser As New Timer With {.Interval = 20}
+                       AddHandler tAnswer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Text = "Cancel DeDupe").SelectMany(Function(o) o.Controls.OfType(Of Button)).Where(Function(b) b.Text.Replace("&", "") = "Yes").ToList().ForEach(Sub(b) b.PerformClick())
+                       AddHandler tUser.Tick, Sub()
+                                                  If Not f.Results.Text.StartsWith("Processing") Then Return
+                                                  tUser.Stop()
+                                                  f.btnCancel.PerformClick()
+                                                  f.btnMain.PerformClick()
+                                                  f.btnStartDedupe.PerformClick()
+                                              End Sub
+                       tAnswer.Start()
+                       tUser.Start()
+                       f.btnStartDedupe.PerformClick()
+                       tAnswer.Stop()
+                       Assert.Equal("DeDupe", f.btnStartDedupe.Text)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub WindowOpensOnMainAndItsTabsSwitchPanels()
         WithWindow(Sub(f)
                        Assert.True(f.pMain.Visible)
@@ -97,8 +122,11 @@ Public Class InterfaceTests
         Dim sRoot As String = MakeTree(), sOut As String = ""
         RunCli(sOut, "", sRoot, "/pause:no")
         WithWindow(Sub(f)
+                       ' The user clicks into the first row's Original cell while the grid fills.
+                       AddHandler f.DataGridView2.RowsAdded, Sub(s, e) If e.RowIndex = 0 Then f.DataGridView2.CurrentCell = f.DataGridView2.Rows(0).Cells(1)
                        LoadLog(f, Path.Combine(sRoot, "!dedupelog.txt"))
                        Assert.Equal(6, f.DataGridView2.Rows.Count)
+                       Assert.Equal(f.DataGridView2.Rows(0).Cells(1).Tag, f.DataGridView2.Rows(0).Cells(1).Value)
                        Assert.Equal(sRoot & "\", f.txtWorkRoot.Text)
                        Assert.Equal(Path.Combine(sRoot, "[Deduped]"), f.txtDupeRoot.Text)
                        Assert.True(Tips(f, 2).All(Function(t) t.StartsWith(sRoot & "\")))

@@ -195,7 +195,7 @@ Partial Public Class DeDupe3Interface
 
         ' When a path column (1, 2 or 4) is resized, every row's cell text is re-shortened to fit
         ' the new width, and the full path stays in the tooltip.
-        If e.Column.Index = 1 Or e.Column.Index = 2 Or e.Column.Index = 4 And Not LogGridIsUpdating And CType(sender, DataGridView).Rows.Count > 0 Then
+        If (e.Column.Index = 1 Or e.Column.Index = 2 Or e.Column.Index = 4) And Not LogGridIsUpdating And CType(sender, DataGridView).Rows.Count > 0 Then
             ' While this flag is set, the edit handlers return at once, so cell writes in this
             ' loop are not reverted or replaced.
             LogGridIsUpdating = True
@@ -218,12 +218,12 @@ Partial Public Class DeDupe3Interface
                     ' PathEllipsis shortens the middle of the path so the file name at the end
                     ' stays visible within the column width and row height.
                     TextRenderer.MeasureText(sValue, If(.Cells(e.Column.Index).Style.Font, CType(sender, DataGridView).Font), New Size(CType(sender, DataGridView).Columns(e.Column.Index).Width, oRow.Height), TextFormatFlags.ModifyString Or TextFormatFlags.PathEllipsis)
-                    .Cells(e.Column.Index).Value = sValue
-                    If sValue.IndexOf("\0") >= 0 Then
-                        sTip = sValue.Substring(0, sValue.IndexOf("\0"))
+                    If sValue.IndexOf(vbNullChar) >= 0 Then
+                        sTip = sValue.Substring(0, sValue.IndexOf(vbNullChar))
                     Else
                         sTip = sValue
                     End If
+                    .Cells(e.Column.Index).Value = sTip
                     ' The Tag keeps the displayed text, so GridValueEditEnd can put it back after
                     ' any edit.
                     .Cells(e.Column.Index).Tag = .Cells(e.Column.Index).Value

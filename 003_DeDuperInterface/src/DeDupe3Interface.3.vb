@@ -15,6 +15,9 @@ Partial Public Class DeDupe3Interface
     Private Sub btnStartDedupe_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         SaveToolSettings()
         If bRunning = False Then
+            ' A cancelled run keeps oDeduper until its polling below has ended. A start click
+            ' before then is ignored, or the new run would drop the deduper the old one polls.
+            If oDeduper IsNot Nothing Then Exit Sub
             lblMsg.Text = "Dedupe Started"
             sSkipList = ""
             bRunning = True
@@ -238,23 +241,23 @@ Partial Public Class DeDupe3Interface
                     ' changed in place.
                     tstr = String.Copy(tDedupeItem.Original)
                     TextRenderer.MeasureText(tstr, If(UserRow.Cells(1).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(1).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
-                    .Cells(1).Value = tstr
-                    If tstr.IndexOf("\0") >= 0 Then
-                        tDedupeItem.Original = tstr.Substring(0, tstr.IndexOf("\0"))
+                    If tstr.IndexOf(vbNullChar) >= 0 Then
+                        tDedupeItem.Original = tstr.Substring(0, tstr.IndexOf(vbNullChar))
                     Else
                         tDedupeItem.Original = tstr
                     End If
+                    .Cells(1).Value = tDedupeItem.Original
                     .Cells(1).Tag = .Cells(1).Value
                     .Cells(2).ToolTipText = String.Copy(tDedupeItem.Duplicate)
                     If r.IsMatch(tDedupeItem.Duplicate) = False And workroot <> "" Then .Cells(2).ToolTipText = workroot & .Cells(2).ToolTipText
                     tstr = String.Copy(tDedupeItem.Duplicate)
                     TextRenderer.MeasureText(tstr, If(UserRow.Cells(2).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(2).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
-                    .Cells(2).Value = tstr
-                    If tstr.IndexOf("\0") >= 0 Then
-                        tDedupeItem.Duplicate = tstr.Substring(0, tstr.IndexOf("\0"))
+                    If tstr.IndexOf(vbNullChar) >= 0 Then
+                        tDedupeItem.Duplicate = tstr.Substring(0, tstr.IndexOf(vbNullChar))
                     Else
                         tDedupeItem.Duplicate = tstr
                     End If
+                    .Cells(2).Value = tDedupeItem.Duplicate
                     .Cells(2).Tag = .Cells(2).Value
                     .Cells(3).Value = tDedupeItem.Action
                     .Cells(3).ReadOnly = True
@@ -267,12 +270,12 @@ Partial Public Class DeDupe3Interface
                     If (r.IsMatch(tDedupeItem.MovedTo) = False Or System.IO.File.Exists(duperoot & tDedupeItem.MovedTo)) And duperoot <> "" Then .Cells(4).ToolTipText = duperoot & .Cells(4).ToolTipText
                     tstr = String.Copy(tDedupeItem.MovedTo)
                     TextRenderer.MeasureText(tstr, If(UserRow.Cells(4).Style.Font, DataGridView2.Font), New Size(DataGridView2.Columns(4).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
-                    .Cells(4).Value = tstr
-                    If tstr.IndexOf("\0") >= 0 Then
-                        tDedupeItem.MovedTo = tstr.Substring(0, tstr.IndexOf("\0"))
+                    If tstr.IndexOf(vbNullChar) >= 0 Then
+                        tDedupeItem.MovedTo = tstr.Substring(0, tstr.IndexOf(vbNullChar))
                     Else
                         tDedupeItem.MovedTo = tstr
                     End If
+                    .Cells(4).Value = tDedupeItem.MovedTo
                     .Cells(4).Tag = .Cells(4).Value
                     ' The check uses the full path in the tooltip. A moved-to file that no longer
                     ' exists, or an empty MovedTo, is shown in red.
@@ -282,7 +285,7 @@ Partial Public Class DeDupe3Interface
                     .Cells(5).Value = String.Copy(tDedupeItem.Hash)
                     .Cells(5).ReadOnly = True
                     .Cells(5).Style.BackColor = Drawing.Color.FromArgb(255, 220, 220, 220)
-                    .Cells(3).Style.Font = New Font(DataGridView2.DefaultCellStyle.Font.FontFamily, DataGridView2.DefaultCellStyle.Font.Size - 3, DataGridView2.DefaultCellStyle.Font.Style)
+                    .Cells(5).Style.Font = New Font(DataGridView2.DefaultCellStyle.Font.FontFamily, DataGridView2.DefaultCellStyle.Font.Size - 3, DataGridView2.DefaultCellStyle.Font.Style)
                 End With
                 iRows = DataGridView2.Rows.Add(UserRow)
                 ' DoEvents runs per row so long result lists keep the form responsive while
@@ -424,12 +427,12 @@ Partial Public Class DeDupe3Interface
                         ' string and would otherwise alter the interned path stored in column 2.
                         tempstr = String.Copy(sFolders(iCount))
                         TextRenderer.MeasureText(tempstr, If(UserRow.Cells(0).Style.Font, DataGridView1.Font), New Size(DataGridView1.Columns(0).Width, UserRow.Height), TextFormatFlags.PathEllipsis Or TextFormatFlags.ModifyString)
-                        .Cells(0).Value = tempstr
-                        If tempstr.IndexOf("\0") >= 0 Then
-                            sFolders(iCount) = tempstr.Substring(0, tempstr.IndexOf("\0"))
+                        If tempstr.IndexOf(vbNullChar) >= 0 Then
+                            sFolders(iCount) = tempstr.Substring(0, tempstr.IndexOf(vbNullChar))
                         Else
                             sFolders(iCount) = tempstr
                         End If
+                        .Cells(0).Value = sFolders(iCount)
                         .Cells(1).Value = CStr(-1)
                     End With
                     C = DataGridView1.Rows.Add(UserRow)
@@ -444,13 +447,17 @@ Partial Public Class DeDupe3Interface
 
     ''' <summary>
     ''' This is a depth-first walk, so each folder is listed before its own subfolders. A folder
-    ''' named [deduped] (any case) is skipped with its whole subtree. An exception from
-    ''' GetDirectories, such as a folder that cannot be read, is not caught here and ends the walk.
+    ''' named [deduped] (any case) is skipped with its whole subtree. A folder that cannot be read
+    ''' is listed without subfolders.
     ''' </summary>
     Private Sub ProcessFolders(ByVal sFolder As String)
         Dim sSubFolders() As String
         Dim sFolder2 As String
-        sSubFolders = System.IO.Directory.GetDirectories(sFolder)
+        Try
+            sSubFolders = System.IO.Directory.GetDirectories(sFolder)
+        Catch ex As UnauthorizedAccessException
+            Exit Sub
+        End Try
         For Each sFolder2 In sSubFolders
             If LCase(DirectoryName(sFolder2)) <> "[deduped]" Then
                 If iNumFolders > 0 Then

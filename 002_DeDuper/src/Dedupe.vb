@@ -547,17 +547,19 @@ Partial Public Class Dedupe
     Private Sub ProcessFolders(ByVal sFolder As String)
         ' Only one filter applies: the include list wins over the exclude list. Entries are
         ' inserted into the regex unescaped and without a leading dot, since the pattern already
-        ' supplies "\.". The lookahead at the start leaves out every path that holds "[deduped]"
-        ' in any case, so a "[Deduped]" folder or a renamed "[DEDUPED]" file is not dealt with again.
-        Dim sPattern As String = "^(?!.*(?i:\[deduped\])).*\..*$"
+        ' supplies "\.". Each pattern starts with sNotDeduped, which leaves out every path that
+        ' holds "[deduped]" in any case, so a "[Deduped]" folder or a renamed "[DEDUPED]" file is
+        ' not dealt with again.
+        Dim sNotDeduped As String = "^(?!.*(?i:\[deduped\]))"
+        Dim sPattern As String = sNotDeduped & ".*\..*$"
         ' (?i) makes the extension match case-insensitive whatever case the list entries have.
         If InclExtensions.Count > 0 Then
-            sPattern = "^(?!.*(?i:\[deduped\])).*([^\s]+(\.(?i)(" & Join(InclExtensions.ToArray, "|") & "))$)"
+            sPattern = sNotDeduped & ".*([^\s]+(\.(?i)(" & Join(InclExtensions.ToArray, "|") & "))$)"
 
         ElseIf ExcludedExtensions.Count > 0 Then
             ' The dot is the last one of the path, so a dot in a folder or earlier in the name
             ' does not stand in for it, and each entry is the whole extension.
-            sPattern = "^(?!.*(?i:\[deduped\])).*\.(?i)(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & "$)[^.\\/]*$"
+            sPattern = sNotDeduped & ".*\.(?i)(?!" & Replace(Join(ExcludedExtensions.ToArray, "|"), "|", "$|", 1, -1, vbTextCompare) & "$)[^.\\/]*$"
 
         End If
 

@@ -25,19 +25,19 @@ Module DedupeCmd
 
     Public Sub Main()
         ' init
-        Dim dp() As DeDuper.DedupeItem, ss As String, s() As String, s1() As String, sTimeTotal As String
+        Dim dp() As DeDuper.DedupeItem, sFolder As String, s() As String, s1() As String, sTimeTotal As String
         Dim m As Integer = 0
         Dim ma As Integer = 0
-        Dim iDedupingAction As Integer = 0
+        Dim iValue As Integer = 0
         Dim g As Double = 0
-        Dim bContinue As Boolean = False
+        Dim bIsSwitch As Boolean = False
         Dim bReturnResults As Boolean = False
         Dim ArrList As ArrayList
-        Dim sParameter1 As String = ""
-        Dim sParameter2 As String = ""
-        Dim sParameter3 As String = ""
+        Dim sArg As String = ""
+        Dim sSwitch As String = ""
+        Dim sValue As String = ""
         Dim bIncludeSubs As Boolean = True  ' include subfolders, true=include, false=exclude
-        Dim x3 As Integer = 0
+        Dim iPrioCount As Integer = 0
         Dim iMaxThreadsCount As Integer = 50
 
         Dim bPause As Boolean = True
@@ -48,7 +48,7 @@ Module DedupeCmd
 
         tStart = Date.Now
 
-        Dim x5 As Integer = My.Application.CommandLineArgs.Count
+        Dim iArgCount As Integer = My.Application.CommandLineArgs.Count
         Dim d = Dedupe.GetInstance
 
         ' The default is set before parsing so /action: can override it.
@@ -56,26 +56,26 @@ Module DedupeCmd
         Dim dArr() As DeDuper.FolderPrio
 
         ' parameters
-        For m = 0 To x5 - 1
-            bContinue = False
-            sParameter1 = My.Application.CommandLineArgs(m)
+        For m = 0 To iArgCount - 1
+            bIsSwitch = False
+            sArg = My.Application.CommandLineArgs(m)
             ' A switch must start with "/" and have its colon after the second character.
-            ' sParameter2 keeps the colon, so "/algo:SHA256" gives "/algo:" here and "SHA256" as
+            ' sSwitch keeps the colon, so "/algo:SHA256" gives "/algo:" here and "SHA256" as
             ' the value.
-            If Left(sParameter1, 1) = "/" And InStr(sParameter1, ":", CompareMethod.Text) > 2 Then
-                sParameter2 = Left(sParameter1, InStr(sParameter1, ":", CompareMethod.Text))
-                bContinue = True
+            If Left(sArg, 1) = "/" And InStr(sArg, ":", CompareMethod.Text) > 2 Then
+                sSwitch = Left(sArg, InStr(sArg, ":", CompareMethod.Text))
+                bIsSwitch = True
             End If
 
-            If bContinue Then
-                Select Case LCase(sParameter2)
+            If bIsSwitch Then
+                Select Case LCase(sSwitch)
                     Case "/inclext:"
                         ' Extension Include List
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
                         ' The added "|" leaves one empty last element that the loop stops before.
                         ' For example, "JPG|GIF" becomes "JPG", "GIF", "" and only indexes 0 to 1
                         ' are read. Blank entries are dropped.
-                        s1 = Split(sParameter3 & "|", "|")
+                        s1 = Split(sValue & "|", "|")
                         ArrList = New ArrayList
                         For ma = 0 To UBound(s1) - 1
                             If Not Trim(s1(ma)) = "" Then ArrList.Add(Trim(s1(ma)))
@@ -87,8 +87,8 @@ Module DedupeCmd
                         d.ExcludedExtensions.Clear()
                     Case "/exclext:"
                         ' Extension Exclude lIST
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        s1 = Split(sParameter3 & "|", "|")
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        s1 = Split(sValue & "|", "|")
                         ArrList = New ArrayList
 
                         For ma = 0 To UBound(s1) - 1
@@ -101,59 +101,59 @@ Module DedupeCmd
 
                     Case "/inclsub:"
                         ' include subfolders yes/no
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        sParameter3 = Trim(LCase(sParameter3))
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        sValue = Trim(LCase(sValue))
                         ' Only "no" changes this. Any other value keeps subfolders included.
-                        If sParameter3 = "no" Then bIncludeSubs = False
+                        If sValue = "no" Then bIncludeSubs = False
                     Case "/action:"
                         ' Dedupe action
-                        If IsNumeric(Right(sParameter1, sParameter1.Length - sParameter2.Length)) Then
-                            iDedupingAction = CInt(Right(sParameter1, sParameter1.Length - sParameter2.Length))
+                        If IsNumeric(Right(sArg, sArg.Length - sSwitch.Length)) Then
+                            iValue = CInt(Right(sArg, sArg.Length - sSwitch.Length))
                             ' Non-numeric or out-of-range values keep the current action.
-                            If iDedupingAction >= 1 And iDedupingAction <= 6 Then d.DeDupingAction = iDedupingAction
+                            If iValue >= 1 And iValue <= 6 Then d.DeDupingAction = iValue
                         End If
 
                     Case "/threads:"
                         ' border hash threadscount
-                        If IsNumeric(Right(sParameter1, sParameter1.Length - sParameter2.Length)) Then
-                            iDedupingAction = CInt(Right(sParameter1, sParameter1.Length - sParameter2.Length))
+                        If IsNumeric(Right(sArg, sArg.Length - sSwitch.Length)) Then
+                            iValue = CInt(Right(sArg, sArg.Length - sSwitch.Length))
                             ' Values outside 1 to 200 are ignored and the current thread count
                             ' stays.
-                            If iDedupingAction >= 1 And iDedupingAction <= 200 Then d.MaxThreadsCount = iDedupingAction ' set it
+                            If iValue >= 1 And iValue <= 200 Then d.MaxThreadsCount = iValue ' set it
                         End If
 
                     Case "/algo:"
                         ' hash algo
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        sParameter3 = sParameter3.ToUpper
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        sValue = sValue.ToUpper
                         ' check Parameter
-                        If sParameter3 = "CRC32" Or sParameter3 = "MD5" Or sParameter3 = "SHA1" Or sParameter3 = "SHA256" Or sParameter3 = "SHA384" Or sParameter3 = "SHA512" Then
+                        If sValue = "CRC32" Or sValue = "MD5" Or sValue = "SHA1" Or sValue = "SHA256" Or sValue = "SHA384" Or sValue = "SHA512" Then
                             ' Unknown names keep the current algorithm. The name also labels the
                             ' hash counter row.
-                            sAlgo = sParameter3
+                            sAlgo = sValue
                         End If
 
                     Case "/centraldupefolder:"
                         ' central dupe folder
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        d.CentralDupeBackupFolder = sParameter3
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        d.CentralDupeBackupFolder = sValue
 
                     Case "/result:"
                         ' result file path
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        d.ResultTextFileOutputPath = sParameter3
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        d.ResultTextFileOutputPath = sValue
 
                     Case "/folderpriolist:"
                         ' Folder priority list file 
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
 
-                        If File.Exists(sParameter3) Then
+                        If File.Exists(sValue) Then
                             ' get list
                             Dim l As String = ""
 
                             ' A read failure leaves l empty, so the option is ignored.
                             Try
-                                Using tr As New StreamReader(sParameter3)
+                                Using tr As New StreamReader(sValue)
                                     l = tr.ReadToEnd()
                                 End Using
 
@@ -176,35 +176,35 @@ Module DedupeCmd
                                         s1 = Split(Trim(s(ma)), "|")
                                         If IsNumeric(s1(0)) And Directory.Exists(Trim(s1(1))) Then
                                             ' dArr(0) already exists after ReDim, so the array
-                                            ' grows only from the second valid entry. x3 ends as
-                                            ' the count of entries kept.
-                                            If x3 > 0 Then ReDim Preserve dArr(x3)
-                                            dArr(x3).Folder = LCase(Trim(s1(1)))
-                                            dArr(x3).Priority = CInt(s1(0))
-                                            x3 += 1
+                                            ' grows only from the second valid entry. iPrioCount
+                                            ' ends as the count of entries kept.
+                                            If iPrioCount > 0 Then ReDim Preserve dArr(iPrioCount)
+                                            dArr(iPrioCount).Folder = LCase(Trim(s1(1)))
+                                            dArr(iPrioCount).Priority = CInt(s1(0))
+                                            iPrioCount += 1
                                         End If
                                     End If
                                 Next
                                 ' The list is replaced only when at least one line was valid.
-                                If x3 > 0 Then d.FolderPrioritiesList = dArr
+                                If iPrioCount > 0 Then d.FolderPrioritiesList = dArr
                             End If
                         End If
 
                     Case "/returnresults:"
                         ' Return Reuslts yes/no
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        sParameter3 = Trim(LCase(sParameter3))
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        sValue = Trim(LCase(sValue))
                         ' Only "yes" turns the listing on.
-                        If sParameter3 = "yes" Then bReturnResults = True
+                        If sValue = "yes" Then bReturnResults = True
                     Case "/pause:"
                         ' Pause yes/no
-                        sParameter3 = Right(sParameter1, sParameter1.Length - sParameter2.Length)
-                        sParameter3 = Trim(LCase(sParameter3))
+                        sValue = Right(sArg, sArg.Length - sSwitch.Length)
+                        sValue = Trim(LCase(sValue))
                         ' Only "no" turns the pause off.
-                        If sParameter3 = "no" Then bPause = False
+                        If sValue = "no" Then bPause = False
                 End Select
             Else
-                Select Case LCase(sParameter1)
+                Select Case LCase(sArg)
                 Case "/?"
                     bShowHelp = True
                 Case "/h"
@@ -212,32 +212,32 @@ Module DedupeCmd
                 Case Else
                     ' Any argument that isn't a recognized switch, including a switch without a
                     ' colon, is taken as the folder. The last one wins.
-                    ss = sParameter1
+                    sFolder = sArg
                 End Select
             End If
         Next
 
         ' Help is shown when asked for or when no folder was given. A folder that doesn't exist
         ' falls through both branches and Main ends with no output.
-        If bShowHelp Or ss = "" Then
+        If bShowHelp Or sFolder = "" Then
             Call ShowHelp()
-            If ss = "" Then
+            If sFolder = "" Then
                 Environment.Exit(-99)
             Else
                 Environment.Exit(0)
             End If
-        ElseIf Not ss = "" And Directory.Exists(ss) Then
+        ElseIf Not sFolder = "" And Directory.Exists(sFolder) Then
             With d
 
                 ' Defaults are applied only after parsing, so explicit /centraldupefolder: and
                 ' /result: values are kept. The central folder default applies only to action 5.
-                If .DeDupingAction = 5 And .CentralDupeBackupFolder = "" Then .CentralDupeBackupFolder = Path.Combine(ss, "[Deduped]")
-                If .ResultTextFileOutputPath = "" Then .ResultTextFileOutputPath = Path.Combine(ss, "!dedupelog.txt")
+                If .DeDupingAction = 5 And .CentralDupeBackupFolder = "" Then .CentralDupeBackupFolder = Path.Combine(sFolder, "[Deduped]")
+                If .ResultTextFileOutputPath = "" Then .ResultTextFileOutputPath = Path.Combine(sFolder, "!dedupelog.txt")
 
                 Console.WriteLine("Dedupe  " & gsVersion & " by Zendedex/JALRINIX " & gsYear)
                 Console.WriteLine("-----------------------------------------------------------------")
                 Console.WriteLine("Processing Folder: ")
-                Console.WriteLine(" " & ss)
+                Console.WriteLine(" " & sFolder)
                 ' Counter rows 7 to 14 are laid out so the value field starts at column 20 and is
                 ' 10 wide, which is where UpdateCounters writes. On rows 11 and 12 the total field
                 ' starts at column 32.
@@ -263,7 +263,7 @@ Module DedupeCmd
 
                 ' continue
                 AddHandler EventHandlers.CountUpdates, AddressOf UpdateCounters
-                .DedupeFilesInFolder(ss, bIncludeSubs, sAlgo)
+                .DedupeFilesInFolder(sFolder, bIncludeSubs, sAlgo)
 
                 ' The run keeps going after DedupeFilesInFolder returns, so Main polls isRunning
                 ' once a second until it finishes.
@@ -328,7 +328,7 @@ Module DedupeCmd
     Private Sub ShowHelp()
 
         Console.WriteLine("")
-        Console.WriteLine("Dedupe Files Command Line V4.1.0.0 by Zendedex/JALRINIX in 2011/12")
+        Console.WriteLine("Dedupe Files Command Line " & gsVersion & " by Zendedex/JALRINIX in " & gsYear)
         Console.WriteLine("")
         Console.WriteLine("------------------------------")
         Console.WriteLine("Usage:")

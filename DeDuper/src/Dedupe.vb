@@ -64,7 +64,7 @@ Partial Public Class Dedupe
     Private ExclExtensions As New ArrayList
     Private InclExtensions As New ArrayList
     Private CentralDupeBackFolder As String = ""
-    Private DeDupeAction As Integer = 3
+    Private DeDupeAction As Integer = DupeAction.MoveToLocalSubDirOnly
     Private Shared currSearch As DirSearchWorker
 
 #End Region
@@ -409,7 +409,7 @@ Partial Public Class Dedupe
                 ErrText = "Configuring Extensions to Exclude and Extensions to Include Conflicts Each Other."
             End If
 
-            If DeDupeAction = 5 And CentralDupeBackFolder <> "" And Not FolderIsOkay(CentralDupeBackFolder, False, False) Then
+            If DeDupeAction = DupeAction.MoveToMirrorSubDirsStruct And CentralDupeBackFolder <> "" And Not FolderIsOkay(CentralDupeBackFolder, False, False) Then
                 ErrNum = -4
                 ErrText = "Option was Set to Move Dupes to Centralized Folder Location, but the specified Location is invalid."
             End If
@@ -468,7 +468,7 @@ Partial Public Class Dedupe
 
             ' Action 5 without a central folder falls back to moving duplicates into a "[Deduped]"
             ' folder under the scanned root, as both programs' defaults do.
-            If DeDupeAction = 5 AndAlso (CentralDupeBackFolder = "" Or CentralDupeBackFolder Is Nothing) Then CentralDupeBackFolder = RootDir & "[Deduped]"
+            If DeDupeAction = DupeAction.MoveToMirrorSubDirsStruct AndAlso (CentralDupeBackFolder = "" Or CentralDupeBackFolder Is Nothing) Then CentralDupeBackFolder = RootDir & "[Deduped]"
 
             ProcessList = New List(Of FileItem)
             Call ProcessFolders(RootDir)
@@ -1097,7 +1097,7 @@ Partial Public Class Dedupe
 
             If m_FileCountDuplicates > 0 Then
                 'Dupe Root Dir
-                If DeDupeAction = 2 Or DeDupeAction = 3 Then
+                If DeDupeAction = DupeAction.RenameAndMoveToLocalSubDir Or DeDupeAction = DupeAction.MoveToLocalSubDirOnly Then
                     sOutStr &= "#WORK'N DUPE ROOT#" & vbTab & RootDir & vbNewLine
                     m_WorkRoot = RootDir
                     m_DupeRoot = RootDir
@@ -1105,7 +1105,7 @@ Partial Public Class Dedupe
                     sOutStr &= "#WORK ROOT#" & vbTab & RootDir & vbNewLine
                     m_WorkRoot = RootDir
                 End If
-                If DeDupeAction = 5 Then
+                If DeDupeAction = DupeAction.MoveToMirrorSubDirsStruct Then
                     sOutStr &= "#DUPE ROOT#" & vbTab & CentralDupeBackFolder & vbNewLine
                     m_DupeRoot = CentralDupeBackupFolder
                 End If
@@ -1130,13 +1130,13 @@ Partial Public Class Dedupe
                     ' "Deleted" and "Reported" all fit.
                     iWidth(2) = 10
 
-                    If DeDupeAction = 5 Then
+                    If DeDupeAction = DupeAction.MoveToMirrorSubDirsStruct Then
                         ' With action 5, MovedTo lies under the central folder, so that prefix is
                         ' cut instead. Delete and report entries keep MovedTo as stored, which is
                         ' empty.
                         aRes(3, U) = Strings.Right(DedupeListArr(U).MovedTo, DedupeListArr(U).MovedTo.Length - CentralDupeBackFolder.Length)
                     Else
-                        If DeDupeAction = 2 Or DeDupeAction = 3 Then
+                        If DeDupeAction = DupeAction.RenameAndMoveToLocalSubDir Or DeDupeAction = DupeAction.MoveToLocalSubDirOnly Then
                             aRes(3, U) = Strings.Right(DedupeListArr(U).MovedTo, DedupeListArr(U).MovedTo.Length - RootDir.Length)
                         Else
                             aRes(3, U) = DedupeListArr(U).MovedTo
@@ -1191,28 +1191,28 @@ Partial Public Class Dedupe
         ' CentralDupeBackFolder, 6 only reports. iCnt selects the shared tail: 1 is a move, 2 is a
         ' delete, 0 is nothing further.
         Select Case DeDupeAction
-            Case 1
+            Case DupeAction.RenameDupeFile
                 '1: Rename Dupe in its own Directory + [deduped]
                 sDupeFileNew = BuildDupeFileName(oDup, oOrg)
                 sDest = oDup.DirectoryFull & sDupeFileNew
                 iCnt = 1
-            Case 2
+            Case DupeAction.RenameAndMoveToLocalSubDir
                 '2: Move Dupe to a [Deduped] Subfolder of the Dupe's dir and rename it
                 sDupeFileNew = BuildDupeFileName(oDup, oOrg)
                 sDest = oDup.DirectoryFull & "[Deduped]\" & sDupeFileNew
                 iCnt = 1
-            Case 3
+            Case DupeAction.MoveToLocalSubDirOnly
                 '3: Move Dupe to a [Deduped] Subfolder of the Dupe's dir without renaming
                 sDest = oDup.DirectoryFull & "[Deduped]\" & oDup.Name
                 iCnt = 1
-            Case 4
+            Case DupeAction.DeleteDupeFile
                 '4: Delete Dupe
                 iCnt = 2
-            Case 5
+            Case DupeAction.MoveToMirrorSubDirsStruct
                 '5: Move Dupe to a centralised Dupe Folder (keap Subtree)
                 sDest = Path.GetFullPath(Path.Combine(CentralDupeBackFolder, oDup.Directory, oDup.Name))
                 iCnt = 1
-            Case 6
+            Case DupeAction.ReportOnly
                 '6: Report Only
                 sFrom = oDup.FullPath
                 sTo = oOrg.FullPath

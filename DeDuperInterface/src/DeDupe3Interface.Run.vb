@@ -50,7 +50,7 @@ Partial Public Class DeDupe3Interface
                 End If
                 If Strings.Right(Folder, 1) <> "\" Then Folder = Folder & "\"
                 oDeduper.DeDupingAction = iDupeAction
-                If iDupeAction = 5 Then
+                If iDupeAction = DupeAction.MoveToMirrorSubDirsStruct Then
                     oDeduper.CentralDupeBackupFolder = CentralDupeBackFolder.Text
                 Else
                     oDeduper.CentralDupeBackupFolder = ""
@@ -309,7 +309,7 @@ Partial Public Class DeDupe3Interface
     Private Sub CheckDupeAction5()
         ' Action 5 is the only action that uses the central backup folder; the start handler also
         ' sends an empty folder for every other action.
-        If iDupeAction = 5 Then
+        If iDupeAction = DupeAction.MoveToMirrorSubDirsStruct Then
             lblCentralDup.Visible = True
             CentralDupeBackFolder.Visible = True
             btnCentralDup.Visible = True

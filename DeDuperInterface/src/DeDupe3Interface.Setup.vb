@@ -94,7 +94,7 @@ Partial Public Class DeDupe3Interface
         ButtonList.Add(btnBrowseFolder)
         ButtonList.Add(btnQuit)
 
-        iDupeAction = 3
+        iDupeAction = DeDuper.DupeAction.MoveToLocalSubDirOnly
         ' The saved action is 1-based (1 to 6, default 3), and DAction is 0-based. A stored value
         ' outside 1 to 6 makes the index below throw.
         iDupeAction = CInt(GetSetting("DeDuper", "Interface", "iDupeAction", CStr(iDupeAction)))

@@ -52,7 +52,7 @@ Module DedupeCmd
         Dim d = Dedupe.GetInstance
 
         ' The default is set before parsing so /action: can override it.
-        d.DeDupingAction = 5
+        d.DeDupingAction = DupeAction.MoveToMirrorSubDirsStruct
         Dim dArr() As DeDuper.FolderPrio
 
         ' parameters
@@ -110,7 +110,7 @@ Module DedupeCmd
                         If IsNumeric(Right(sArg, sArg.Length - sSwitch.Length)) Then
                             iValue = CInt(Right(sArg, sArg.Length - sSwitch.Length))
                             ' Non-numeric or out-of-range values keep the current action.
-                            If iValue >= 1 And iValue <= 6 Then d.DeDupingAction = iValue
+                            If iValue >= DupeAction.RenameDupeFile And iValue <= DupeAction.ReportOnly Then d.DeDupingAction = iValue
                         End If
 
                     Case "/threads:"
@@ -231,7 +231,7 @@ Module DedupeCmd
 
                 ' Defaults are applied only after parsing, so explicit /centraldupefolder: and
                 ' /result: values are kept. The central folder default applies only to action 5.
-                If .DeDupingAction = 5 And .CentralDupeBackupFolder = "" Then .CentralDupeBackupFolder = Path.Combine(sFolder, "[Deduped]")
+                If .DeDupingAction = DupeAction.MoveToMirrorSubDirsStruct And .CentralDupeBackupFolder = "" Then .CentralDupeBackupFolder = Path.Combine(sFolder, "[Deduped]")
                 If .ResultTextFileOutputPath = "" Then .ResultTextFileOutputPath = Path.Combine(sFolder, "!dedupelog.txt")
 
                 Console.WriteLine("Dedupe  " & gsVersion & " by Zendedex/JALRINIX " & gsYear)

@@ -12,9 +12,6 @@ Imports System.IO
 ''' interface or remember that the result of one Compute call needs to be ~ (XOR) before
 ''' being passed in as the seed for the next Compute call.
 ''' </remarks>
-''' <summary>
-''' CRC-32 as a HashAlgorithm, so ComputeHash and streams work with it. The result is 4 bytes.
-''' </summary>
 <CLSCompliant(False)> _
     Public Class Crc32
         Inherits HashAlgorithm
@@ -41,7 +38,7 @@ Imports System.IO
                 Dim s As String = String.Empty
                 Using fs As FileStream = File.Open(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
                     For Each b As Byte In MyClass.ComputeHash(fs)
-                        s &= b.ToString("x2").ToLower
+                        s &= b.ToString("x2")
                     Next
                 End Using
                 Return s
@@ -57,7 +54,7 @@ Imports System.IO
             ' different CRC.
             bUTF16 = System.Text.Encoding.Unicode.GetBytes(sStr)
             For Each b As Byte In MyClass.ComputeHash(bUTF16)
-                s &= b.ToString("x2").ToLower
+                s &= b.ToString("x2")
             Next
             Return s
         End Function
@@ -65,7 +62,7 @@ Imports System.IO
         Public Function CRC32Byte(ByVal bte As Byte()) As String
             Dim s As String = String.Empty
             For Each b As Byte In MyClass.ComputeHash(bte)
-                s &= b.ToString("x2").ToLower
+                s &= b.ToString("x2")
             Next
             Return s
         End Function
@@ -160,7 +157,7 @@ Imports System.IO
             For i = start To start + size - 1
                 ' Each byte takes one lookup: the input byte XOR the low byte of crc picks the
                 ' entry, which is XORed into crc shifted right by 8.
-                crc = (crc >> 8) Xor table(CByte(buffer(i)) Xor (crc And &HFF))
+                crc = (crc >> 8) Xor table(buffer(i) Xor (crc And &HFF))
             Next
             Return crc
         End Function

@@ -980,7 +980,7 @@ Partial Public Class Dedupe
                 bRet = False
                 iSwapTriggerFalse = 1
             End If
-        ElseIf sOrgBase.ToString.Length < sDupeBase.ToString.Length Then
+        ElseIf sOrgBase.Length < sDupeBase.Length Then
             If InStr(1, sDupeBase, "COPY", vbTextCompare) = 0 And InStr(1, sDupeBase, "BACKUP", vbTextCompare) = 0 And InStr(1, sDupeBase, "SAVE", vbTextCompare) = 0 And InStr(1, sDupeBase, "TEMP", vbTextCompare) = 0 And RegExTest(sDupeBase, sPattern, 0, 1, 1) = False And sDupeExt <> "TMP" And sDupeExt <> "BAK" And Strings.Left(sDupeBase, 8) <> "COPY OF " And Strings.Right(sDupeBase, 7) <> " - COPY" Then
                 bRet = True
                 iSwapTrigger = 9
@@ -1144,7 +1144,7 @@ Partial Public Class Dedupe
                     End If
                     If aRes(3, U).Length > iWidth(3) Then iWidth(3) = aRes(3, U).Length
 
-                    aRes(4, U) = DedupeListArr(U).Hash.ToString
+                    aRes(4, U) = DedupeListArr(U).Hash
                     ' The hash column width comes from the hash itself, which is uppercase hex of
                     ' fixed length per algorithm: 40 characters for SHA1, 32 for MD5.
                     iWidth(4) = IIf(aRes(4, U).Length > 0, aRes(4, U).Length, iWidth(4))
@@ -1182,36 +1182,36 @@ Partial Public Class Dedupe
         Dim sDupeFileNew As String = ""
         Dim sFrom As String = ""
         Dim sTo As String = ""
-        Dim iCnt As Integer = 0
+        Dim iFileOp As Integer = 0
         Dim bFileExistsDupe As Boolean = False
 
-        iCnt = 0
+        iFileOp = 0
         ' Action codes: 1 renames in place, 2 moves into a "[Deduped]" subfolder and renames, 3
         ' moves into that subfolder keeping the name, 4 deletes, 5 moves under
-        ' CentralDupeBackFolder, 6 only reports. iCnt selects the shared tail: 1 is a move, 2 is a
-        ' delete, 0 is nothing further.
+        ' CentralDupeBackFolder, 6 only reports. iFileOp selects the shared tail: 1 is a move, 2 is
+        ' a delete, 0 is nothing further.
         Select Case DeDupeAction
             Case DupeAction.RenameDupeFile
                 '1: Rename Dupe in its own Directory + [deduped]
                 sDupeFileNew = BuildDupeFileName(oDup, oOrg)
                 sDest = oDup.DirectoryFull & sDupeFileNew
-                iCnt = 1
+                iFileOp = 1
             Case DupeAction.RenameAndMoveToLocalSubDir
                 '2: Move Dupe to a [Deduped] Subfolder of the Dupe's dir and rename it
                 sDupeFileNew = BuildDupeFileName(oDup, oOrg)
                 sDest = oDup.DirectoryFull & "[Deduped]\" & sDupeFileNew
-                iCnt = 1
+                iFileOp = 1
             Case DupeAction.MoveToLocalSubDirOnly
                 '3: Move Dupe to a [Deduped] Subfolder of the Dupe's dir without renaming
                 sDest = oDup.DirectoryFull & "[Deduped]\" & oDup.Name
-                iCnt = 1
+                iFileOp = 1
             Case DupeAction.DeleteDupeFile
                 '4: Delete Dupe
-                iCnt = 2
+                iFileOp = 2
             Case DupeAction.MoveToMirrorSubDirsStruct
                 '5: Move Dupe to a centralised Dupe Folder (keap Subtree)
                 sDest = Path.GetFullPath(Path.Combine(CentralDupeBackFolder, oDup.Directory, oDup.Name))
-                iCnt = 1
+                iFileOp = 1
             Case DupeAction.ReportOnly
                 '6: Report Only
                 sFrom = oDup.FullPath
@@ -1221,7 +1221,7 @@ Partial Public Class Dedupe
 
         Application.DoEvents()
 
-        If iCnt = 1 Then
+        If iFileOp = 1 Then
             Call CreateDestinationFolder(Path.GetDirectoryName(sDest))
 
             If Directory.Exists(Path.GetDirectoryName(sDest)) = False Then
@@ -1254,7 +1254,7 @@ Partial Public Class Dedupe
 
         Application.DoEvents()
 
-        If iCnt = 2 Then
+        If iFileOp = 2 Then
             If File.Exists(oDup.FullPath) Then
                 sFrom = oDup.FullPath
                 sTo = oOrg.FullPath
@@ -1489,9 +1489,9 @@ Partial Public Class Dedupe
         ' counters. Any failure while reading file details counts the file as skipped.
         SyncLock Me
             Try
-                itmT.FullPath = sFile.FullName.ToString
-                itmT.Name = sFile.Name.ToString
-                itmT.BaseName = Path.GetFileNameWithoutExtension(sFile.Name).ToString
+                itmT.FullPath = sFile.FullName
+                itmT.Name = sFile.Name
+                itmT.BaseName = Path.GetFileNameWithoutExtension(sFile.Name)
                 If sFile.Extension <> "" Then
                     itmT.Extension = Strings.Right(sFile.Extension, sFile.Extension.Length - 1)
                 Else
@@ -1616,19 +1616,19 @@ Partial Public Class Dedupe
         Private Function HashFromFile(ByVal sSource As String, ByVal HashAlgorithmName As String) As String
             Dim sRet As String
             Dim file As FileStream
-            Dim md5 As HashAlgorithm
+            Dim hasher As HashAlgorithm
 
             Try
                 file = New FileStream(sSource, FileMode.Open, FileAccess.Read, FileShare.Read, 8192)
                 ' "CRC32" uses the Crc32 class; every other name goes through GetHashAlgotithm.
                 If HashAlgorithmName = "CRC32" Then
                     'use Crc32 Class
-                    md5 = New Crc32()
+                    hasher = New Crc32()
                 Else
                     ' use it for real   
-                    md5 = GetHashAlgotithm(HashAlgorithmName)
+                    hasher = GetHashAlgotithm(HashAlgorithmName)
                 End If
-                sRet = HashToString(md5.ComputeHash(file))
+                sRet = HashToString(hasher.ComputeHash(file))
                 RaiseEvent IncrHashCounter(ThreadID)
 
             Catch e As Exception
@@ -1636,7 +1636,7 @@ Partial Public Class Dedupe
                 sRet = ""
             Finally
                 If file IsNot Nothing Then file.Close()
-                If md5 IsNot Nothing Then md5.Dispose()
+                If hasher IsNot Nothing Then hasher.Dispose()
             End Try
 
             Return sRet

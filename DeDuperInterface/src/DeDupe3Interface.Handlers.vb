@@ -78,8 +78,8 @@ Partial Public Class DeDupe3Interface
     Private Sub LoadDedupeLog(ByVal sFileName As String)
         ResetCounters()
 
-        Dim namedAs As String
-        Dim BackedUpTo As String
+        Dim sMovedTo As String
+        Dim sAction As String
         Dim originalFrom As String
         Dim sHash As String
         Dim sDuplicate As String
@@ -130,8 +130,8 @@ Partial Public Class DeDupe3Interface
                     originalFrom = Trim(temp(1)) 'File is Dupe of"
                     ' The action is stored upper-cased, so comparisons with it need upper-case
                     ' text.
-                    BackedUpTo = UCase(Trim(temp(2))) '"Moved to"
-                    namedAs = Trim(temp(3))
+                    sAction = UCase(Trim(temp(2))) '"Moved to"
+                    sMovedTo = Trim(temp(3))
                     If temp.Length = 5 Then
                         sHash = Trim(temp(4))
                     Else
@@ -140,9 +140,9 @@ Partial Public Class DeDupe3Interface
 
                     tTempDupeItem = New DeDuper.DedupeItem
                     tTempDupeItem.Original = originalFrom
-                    tTempDupeItem.MovedTo = namedAs
+                    tTempDupeItem.MovedTo = sMovedTo
                     tTempDupeItem.Duplicate = sDuplicate
-                    tTempDupeItem.Action = BackedUpTo
+                    tTempDupeItem.Action = sAction
                     tTempDupeItem.Hash = sHash
                     tDupeItems.Add(tTempDupeItem)
                     ' Relies on the label holding a number. btnLoadLog_Click sets it to 0 before
@@ -260,8 +260,8 @@ Partial Public Class DeDupe3Interface
 
         Dim sMovedTo As String = ""
         Dim sOrigLoc As String = ""
-        Dim sHash As String = ""
         Dim sDuplicate As String = ""
+        Dim sAction As String = ""
         Dim iLoopCtr As Integer = 0
         Dim iSuccessCount As Integer = 0
         Dim iFailCount As Integer = 0
@@ -282,22 +282,22 @@ Partial Public Class DeDupe3Interface
             End If
             If MsgBox(sMsg, MsgBoxStyle.YesNo + MsgBoxStyle.Question, sTitle) = MsgBoxResult.Yes Then
 
-                ' Each row supplies four paths from its cells: the duplicate from cell 3's value,
-                ' and the tooltips of cells 1, 4 and 2.
+                ' Each row supplies its action from cell 3's value, and three paths from the
+                ' tooltips of cells 1, 4 and 2.
                 For Each oSelectedRow As DataGridViewRow In DataGridView2.SelectedRows
-                    sDuplicate = oSelectedRow.Cells(3).Value
-                    sOrigLoc = oSelectedRow.Cells(1).ToolTipText.ToString()
-                    sMovedTo = oSelectedRow.Cells(4).ToolTipText.ToString()
-                    sHash = oSelectedRow.Cells(2).ToolTipText.ToString()
+                    sAction = oSelectedRow.Cells(3).Value
+                    sOrigLoc = oSelectedRow.Cells(1).ToolTipText
+                    sMovedTo = oSelectedRow.Cells(4).ToolTipText
+                    sDuplicate = oSelectedRow.Cells(2).ToolTipText
 
                     ' A restore moves the file from the cell 4 path to the cell 2 path (held in
-                    ' sHash). It runs only when the source exists and the target does not, so it
-                    ' never overwrites a file. Any other case counts as a failure.
+                    ' sDuplicate). It runs only when the source exists and the target does not, so
+                    ' it never overwrites a file. Any other case counts as a failure.
                     If sGroupAction = "Restore" Then
-                        Console.WriteLine("Restore: " & sMovedTo & " back to " & sHash)
-                        If System.IO.File.Exists(sMovedTo) And Not System.IO.File.Exists(sHash) Then
+                        Console.WriteLine("Restore: " & sMovedTo & " back to " & sDuplicate)
+                        If System.IO.File.Exists(sMovedTo) And Not System.IO.File.Exists(sDuplicate) Then
                             Try
-                                System.IO.File.Move(sMovedTo, sHash)
+                                System.IO.File.Move(sMovedTo, sDuplicate)
                                 iSuccessCount += 1
                             Catch ex As Exception
                                 iFailCount += 1
@@ -318,9 +318,9 @@ Partial Public Class DeDupe3Interface
                                 System.IO.File.Delete(sMovedTo)
                                 iSuccessCount += 1
                             Else
-                                If System.IO.File.Exists(sHash) And System.IO.File.Exists(sOrigLoc) And Not sHash = sOrigLoc Then
+                                If System.IO.File.Exists(sDuplicate) And System.IO.File.Exists(sOrigLoc) And Not sDuplicate = sOrigLoc Then
                                     'Mark for Delete
-                                    System.IO.File.Delete(sHash)
+                                    System.IO.File.Delete(sDuplicate)
                                     iSuccessCount += 1
                                 Else
                                     'No need to do anything

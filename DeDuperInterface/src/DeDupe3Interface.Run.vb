@@ -179,7 +179,7 @@ Partial Public Class DeDupe3Interface
         DataGridView2.EditMode = DataGridViewEditMode.EditOnEnter
         ' This is the digit count of the item count. For 1234 items it is 4, which gives column 0
         ' a width of 8*4+16 = 48 px and row labels like "0007".
-        Dim iTempVal As Integer = DedupeFilesList.length.ToString.Length 'Get number of digits for list length
+        Dim iDigits As Integer = DedupeFilesList.length.ToString.Length 'Get number of digits for list length
         Dim tstr As String = ""
         If DedupeFilesList.length > 0 Then
             If bShowHashColumn = True Then
@@ -206,7 +206,7 @@ Partial Public Class DeDupe3Interface
                 ' Every hash is assumed to be as long as the first one; a 64-character hash gives
                 ' 64*8+16 = 528 px.
                 If iCount = 0 Then
-                    DataGridView2.Columns(0).Width = Math.Max((8 * iTempVal) + 16, DataGridView2.Columns(0).MinimumWidth)
+                    DataGridView2.Columns(0).Width = Math.Max((8 * iDigits) + 16, DataGridView2.Columns(0).MinimumWidth)
                     DataGridView2.Columns(3).Width = 65
                     DataGridView2.Columns(5).Width = Math.Max((tDedupeItem.Hash.Length * 8) + 16, DataGridView2.Columns(5).MinimumWidth)
                     ' The space left after the number and action columns and a 50 px margin is
@@ -223,7 +223,7 @@ Partial Public Class DeDupe3Interface
                 With UserRow
                     ' The number is zero-padded to the digit count, e.g. Right("0000" & 7, 4) =
                     ' "0007".
-                    .Cells(0).Value = Strings.Right(Replace(Space(iTempVal), " ", "0", , , CompareMethod.Text) & (iCount + 1), iTempVal)
+                    .Cells(0).Value = Strings.Right(Replace(Space(iDigits), " ", "0", , , CompareMethod.Text) & (iCount + 1), iDigits)
                     .Cells(0).ReadOnly = True
                     .Cells(0).Style.Alignment = DataGridViewContentAlignment.MiddleCenter
                     .Cells(0).Style.BackColor = Drawing.Color.FromArgb(255, 0, 0, 255)
@@ -433,7 +433,7 @@ Partial Public Class DeDupe3Interface
                             sFolders(iCount) = tempstr
                         End If
                         .Cells(0).Value = sFolders(iCount)
-                        .Cells(1).Value = CStr(-1)
+                        .Cells(1).Value = "-1"
                     End With
                     C = DataGridView1.Rows.Add(UserRow)
                     lblSubFolderCount.Text = lblSubFolderCount.Text + 1

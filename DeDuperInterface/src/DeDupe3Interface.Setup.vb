@@ -118,7 +118,7 @@ Partial Public Class DeDupe3Interface
         hashAlgo.Text = GetSetting("DeDuper", "Interface", "HashAlgo", "SHA1")
         ' NumericUpDown.Value throws if the saved count, or the default of 50, lies outside the
         ' control's Minimum and Maximum.
-        iMaxThreads.Value = CInt(GetSetting("DeDuper", "Interface", "NumThreads", CStr(50)))
+        iMaxThreads.Value = CInt(GetSetting("DeDuper", "Interface", "NumThreads", "50"))
 
         EnableDebug.Checked = CBool(GetSetting("DeDuper", "Interface", "Debug", CStr(EnableDebug.Checked)))
         chkShowHash.Checked = CBool(GetSetting("DeDuper", "Interface", "ShowHash", CStr(chkShowHash.Checked)))
@@ -187,7 +187,7 @@ Partial Public Class DeDupe3Interface
 
         If LogGridIsUpdating Then Return
 
-        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText.ToString
+        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).ToolTipText
 
     End Sub
 
@@ -304,14 +304,14 @@ Partial Public Class DeDupe3Interface
         ' The handler is removed before InitDedupe adds it again, so repeated runs keep a single
         ' subscription and counters are not updated twice per event.
         RemoveHandler DeDuper.EventHandlers.CountUpdates, AddressOf UpdateCounters
-        FileCountFileListAdded.Text = CStr(0)
-        FileCountCheckedForDupes.Text = CStr(0)
-        FileCountHashCalced.Text = CStr(0)
-        FileCountUniqueSize.Text = CStr(0)
-        FileCountDuplicates.Text = CStr(0)
-        FileCountFileListSkipped.Text = CStr(0)
-        FileCountHashError.Text = CStr(0)
-        FileCountDupeFinalizeError.Text = CStr(0)
+        FileCountFileListAdded.Text = "0"
+        FileCountCheckedForDupes.Text = "0"
+        FileCountHashCalced.Text = "0"
+        FileCountUniqueSize.Text = "0"
+        FileCountDuplicates.Text = "0"
+        FileCountFileListSkipped.Text = "0"
+        FileCountHashError.Text = "0"
+        FileCountDupeFinalizeError.Text = "0"
 
     End Sub
 
